@@ -17,7 +17,6 @@ Public Class PowerPointPlugin
             Application = Helper.GetApplicationObject("PowerPoint.Application", NewObject)
             Application.Activate()
 
-            ' A missing file skips all work yet returns an empty string, just like success.
             If IO.File.Exists(FileName) Then
                 Dim Document As Object = Application.Presentations.Open(FileName)
                 Dim Slide As Object = Document.Slides(1)
@@ -36,6 +35,8 @@ Public Class PowerPointPlugin
                 ' The chart takes the filled pivot control as its source, so XMLData is set first.
                 ChartSpace.DataSource = QueryCube
                 ChartSpace.Visible = True
+            Else
+                Throw New IO.FileNotFoundException(Nothing, FileName)
             End If
 
             Return String.Empty

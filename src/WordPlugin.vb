@@ -31,6 +31,8 @@ Public Class WordPlugin
 
                 Dim ChartShape As Object = Document.InlineShapes.Item(2).OLEFormat.Object
                 ChartShape.DataSource = InlineShape
+            Else
+                Throw New IO.FileNotFoundException(Nothing, FileName)
             End If
 
             Return String.Empty
