@@ -43,7 +43,7 @@ Public Class PowerPointPlugin
         Catch ex As Exception
             Return ex.Message
         Finally
-            Application.Activate()
+            If Application IsNot Nothing Then Application.Activate()
         End Try
     End Function
 

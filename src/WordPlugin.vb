@@ -39,9 +39,11 @@ Public Class WordPlugin
         Catch ex As Exception
             Return ex.Message
         Finally
-            ' Marks the Normal template as saved so Word does not prompt to save it on close.
-            Application.NormalTemplate.Saved = True
-            Application.Visible = True
+            If Application IsNot Nothing Then
+                ' Marks the Normal template as saved so Word does not prompt to save it on close.
+                Application.NormalTemplate.Saved = True
+                Application.Visible = True
+            End If
         End Try
     End Function
 
