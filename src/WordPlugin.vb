@@ -24,13 +24,13 @@ Public Class WordPlugin
 
                 ' Shapes are taken by position: the first inline shape must be the pivot, the
                 ' second the chart.
-                Dim InlineShape As Object = Document.InlineShapes.Item(1).OLEFormat.Object
-                InlineShape.Width = 670
-                InlineShape.AutoFit = False
-                InlineShape.XMLData = Pivot
+                Dim PivotTable As Object = Document.InlineShapes.Item(1).OLEFormat.Object
+                PivotTable.Width = 670
+                PivotTable.AutoFit = False
+                PivotTable.XMLData = Pivot
 
-                Dim ChartShape As Object = Document.InlineShapes.Item(2).OLEFormat.Object
-                ChartShape.DataSource = InlineShape
+                Dim ChartSpace As Object = Document.InlineShapes.Item(2).OLEFormat.Object
+                ChartSpace.DataSource = PivotTable
             Else
                 Throw New IO.FileNotFoundException(Nothing, FileName)
             End If
