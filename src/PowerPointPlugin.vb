@@ -22,18 +22,18 @@ Public Class PowerPointPlugin
                 Dim Slide As Object = Document.Slides(1)
                 ' Shapes are looked up by name, so the template must hold "PivotTable1" on slide 1
                 ' and "ChartSpace1" on slide 2.
-                Dim QueryCube As Object = Slide.Shapes.Item("PivotTable1").OLEFormat.Object
-                QueryCube.XMLData = Pivot
-                QueryCube.Top = 100
-                QueryCube.Left = 20
-                QueryCube.Width = 670
-                QueryCube.Height = 400
-                QueryCube.Visible = True
+                Dim PivotTable As Object = Slide.Shapes.Item("PivotTable1").OLEFormat.Object
+                PivotTable.XMLData = Pivot
+                PivotTable.Top = 100
+                PivotTable.Left = 20
+                PivotTable.Width = 670
+                PivotTable.Height = 400
+                PivotTable.Visible = True
 
                 Slide = Document.Slides(2)
                 Dim ChartSpace As Object = Slide.Shapes.Item("ChartSpace1").OLEFormat.Object
                 ' The chart takes the filled pivot control as its source, so XMLData is set first.
-                ChartSpace.DataSource = QueryCube
+                ChartSpace.DataSource = PivotTable
                 ChartSpace.Visible = True
             Else
                 Throw New IO.FileNotFoundException(Nothing, FileName)
